@@ -133,6 +133,21 @@ Imports AddEmailAddress.AddEmailAddressShared
         SetDirty()
     End Sub
 
+    ''' <summary>
+    ''' The AddHandler in New wires this. A cancelled window changes nothing; Apply saves the new
+    ''' keystroke.
+    ''' </summary>
+    Private Sub cmdChooseHotkeys_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim theKeyStroke As KeyStroke
+
+        theKeyStroke = KeyStrokeWindow.ChooseKeyStroke()
+        If theKeyStroke IsNot Nothing Then
+            m_hotkeyKeystroke = theKeyStroke
+            lblHotkey.Text = m_hotkeyKeystroke.ToString()
+            SetDirty()
+        End If
+    End Sub
+
     Private Sub cmdChooseHotkeys_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdChooseHotkeys.MouseMove
         Call Me.HandleMouseMove(cmdChooseHotkeys.Name)
     End Sub
@@ -272,27 +287,27 @@ Imports AddEmailAddress.AddEmailAddressShared
         oApp = Nothing
     End Sub
 
-    Private Sub frmAdvancedOptions_MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
+    Private Sub frmAdvancedOptions_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles frmAdvancedOptions.MouseMove
         Call Me.HandleMouseMove(frmAdvancedOptions.Name)
     End Sub
 
-    Private Sub frmFoldersToCheck_MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
+    Private Sub frmFoldersToCheck_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles frmFoldersToCheck.MouseMove
         Call Me.HandleMouseMove(frmFoldersToCheck.Name)
     End Sub
 
-    Private Sub frmFolderToStore_MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
+    Private Sub frmFolderToStore_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles frmFolderToStore.MouseMove
         Call Me.HandleMouseMove(frmFolderToStore.Name)
     End Sub
 
-    Private Sub frmScanNowFolders_MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
+    Private Sub frmScanNowFolders_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles frmScanNowFolders.MouseMove
         Call Me.HandleMouseMove(frmScanNowFolders.Name)
     End Sub
 
-    Private Sub frmScanNowProgress_MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
+    Private Sub frmScanNowProgress_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles frmScanNowProgress.MouseMove
         Call Me.HandleMouseMove(frmScanNowProgress.Name)
     End Sub
 
-    Private Sub frmWhenToScan_MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
+    Private Sub frmWhenToScan_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles frmWhenToScan.MouseMove
         Call Me.HandleMouseMove(frmWhenToScan.Name)
     End Sub
 
@@ -1068,7 +1083,7 @@ Error_Described:
         HandleMouseMove(cmdStoreContactsFolder.Name)
     End Sub
 
-    Private Sub cboDefaultCategory_MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
+    Private Sub cboDefaultCategory_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cboDefaultCategory.MouseMove
         HandleMouseMove(cboDefaultCategory.Name)
     End Sub
 
