@@ -104,16 +104,16 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Private Function AllFolders() As List(Of MAPIFolder)
             Dim result As New List(Of MAPIFolder)
-            Dim pending As New Stack(Of MAPIFolder)(Enumerable.Reverse(Folders))
-            While pending.Count > 0
-                Dim folder As MAPIFolder = pending.Pop()
-                result.Add(folder)
-                For Each child As MAPIFolder In Enumerable.Reverse(folder.Folders)
-                    pending.Push(child)
-                Next
-            End While
+            AddFolders(Folders, result)
             Return result
         End Function
+
+        Private Shared Sub AddFolders(ByVal folders As List(Of MAPIFolder), ByVal result As List(Of MAPIFolder))
+            For Each folder As MAPIFolder In folders
+                result.Add(folder)
+                AddFolders(folder.Folders, result)
+            Next
+        End Sub
     End Class
 
     Public Class MAPIFolder
