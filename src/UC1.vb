@@ -423,6 +423,7 @@ Error_Described:
         End If
 
         cboDefaultCategory.Text = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "DefaultCategory", "(none)")
+        If cboDefaultCategory.Text = "" Then cboDefaultCategory.Text = "(none)"
 
         m_initializing = False
     End Sub
@@ -515,9 +516,7 @@ Error_Described:
         End If
         SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "CopyCategories", CStr(chkCopyCategories.CheckState))
 
-        ' "(none)" is saved as an empty string. GetSetting in LoadCategories applies its "(none)"
-        ' default only when the key is missing, so after a reload the combo receives an empty
-        ' string.
+        ' "(none)" is saved as an empty string. LoadCategories shows an empty string as "(none)".
         If cboDefaultCategory.Text = "(none)" Then
             SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "DefaultCategory", "")
         Else
@@ -630,7 +629,7 @@ Error_Described:
                     theFolder.Name = folderName
                     theFolder.EntryId = entryId
                     theFolder.StoreId = storeId
-                    m_synchronizeFolderList.Add(theFolder)
+                    m_exclusionFolderList.Add(theFolder)
                     theFolder = Nothing
                 End If
             End If
@@ -891,7 +890,7 @@ Error_Described:
                     bRc = AddEmailAddress.AddEmailAddressShared.AddEmailAddressRoutines.GetTo(item, recipientName, recipientEmail, False)
                 Else
                     bRc = AddEmailAddress.AddEmailAddressShared.AddEmailAddressRoutines.GetFrom(item, recipientName, recipientEmail)
-                    bRc = AddEmailAddress.AddEmailAddressShared.AddEmailAddressRoutines.GetTo(item, recipientName, recipientEmail, False)
+                    bRc = AddEmailAddress.AddEmailAddressShared.AddEmailAddressRoutines.GetTo(item, recipientName, recipientEmail, False) Or bRc
                 End If
 
                 If bRc Then

@@ -116,10 +116,6 @@ Public Class PageTests
                           End Sub)
     End Sub
 
-    Private Sub AnswerCancel()
-        m_answers.Enqueue(Sub(window) window.CancelButton.PerformClick())
-    End Sub
-
     Private Sub AnswerKeys(ByVal keyData As Keys)
         m_answers.Enqueue(Sub(window) Invoke(window, "OnKeyDown", New KeyEventArgs(keyData)))
     End Sub
@@ -215,8 +211,15 @@ Public Class PageTests
         Assert.Equal("\\Test Store\Club", Setting("ExclusionFolderEntryId2"))
         Assert.Equal({"Contacts", "Club"}, Find(Of ListBox)("lstFolderName").Items.Cast(Of String)())
 
-        AnswerCancel()
-        Click("cmdChooseSingleFolder")
+        ' After a reload the picker starts from the saved folders; Cancel keeps them.
+        Click("cmdReload")
+        Dim selected As String() = Nothing
+        m_answers.Enqueue(Sub(window)
+                              selected = CType(window.Controls.Find("lstFolders", True)(0), ListBox).SelectedItems.Cast(Of String)().ToArray()
+                              window.CancelButton.PerformClick()
+                          End Sub)
+        Click("cmdChooseMultiFolder")
+        Assert.Equal({"\\Test Store\Contacts", "\\Test Store\Club"}, selected)
         Assert.Equal("2", Setting("ExclusionFolderCount"))
         Assert.Equal(2, Find(Of ListBox)("lstFolderName").Items.Count)
     End Sub

@@ -11,8 +11,9 @@ Public Class AddEmailAddressRoutines
     Public Shared Function GetFrom(ByVal item As Object, ByVal names As Collection, ByVal emails As Collection) As Boolean
         On Error GoTo Error_Described
 
+        Dim email As String = item.SenderEmailAddress
         names.Add(item.SenderName)
-        emails.Add(item.SenderEmailAddress)
+        emails.Add(email)
         Return True
 
 Error_Described:

@@ -4,8 +4,9 @@ Public Class CExtendedMAPIProperties
 
     ''' <summary>
     ''' This shows the prompt and every folder of the mailbox by its path in a modal window. One
-    ''' folder can be chosen, or several when multiple is True. OK replaces folders with the chosen
-    ''' MAPIFolders and returns True. Cancel returns False and changes nothing.
+    ''' folder can be chosen, or several when multiple is True. The folders passed in, matched by
+    ''' EntryID, start selected. OK replaces folders with the chosen MAPIFolders and returns True.
+    ''' Cancel returns False and changes nothing.
     ''' </summary>
     Public Function PickOutlookFolders(ByVal oApp As Microsoft.Office.Interop.Outlook.Application, ByVal multiple As Boolean, ByRef folders As Collection, ByVal prompt As String) As Boolean
         Dim allFolders As New List(Of MAPIFolder)
@@ -17,6 +18,9 @@ Public Class CExtendedMAPIProperties
         AddFolders(oApp.GetNamespace("MAPI").Folders, allFolders)
         For Each folder As MAPIFolder In allFolders
             lstFolders.Items.Add(folder.FolderPath)
+            For Each chosen As Object In folders
+                If chosen.EntryID = folder.EntryID Then lstFolders.SetSelected(lstFolders.Items.Count - 1, True)
+            Next
         Next
 
         Using window As New Form With {.Text = "Choose Folders", .AcceptButton = cmdOK, .CancelButton = cmdCancel}
