@@ -334,13 +334,13 @@ Imports AddEmailAddress.AddEmailAddressShared
     Private Sub cmdStoreContactsFolder_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStoreContactsFolder.Click
         Dim theFolder As Microsoft.Office.Interop.Outlook.MAPIFolder
         Dim nmSpce As Microsoft.Office.Interop.Outlook.NameSpace
-        Dim j As Microsoft.Office.Interop.Outlook.Application
+        Dim oApp As Microsoft.Office.Interop.Outlook.Application
 
         On Error GoTo Error_Described
 
-        j = m_host.OutlookApplication
+        oApp = m_host.OutlookApplication
 
-        nmSpce = j.GetNamespace("MAPI")
+        nmSpce = oApp.GetNamespace("MAPI")
         theFolder = nmSpce.PickFolder
 
         If theFolder IsNot Nothing Then
@@ -361,7 +361,7 @@ Imports AddEmailAddress.AddEmailAddressShared
 
         theFolder = Nothing
         nmSpce = Nothing
-        j = Nothing
+        oApp = Nothing
 
         Exit Sub
 
@@ -675,7 +675,7 @@ Error_Described:
         Dim lTotalAdded As Integer
         Dim bIsSentItemsFolder As Boolean
         Dim iPos, i As Integer
-        Dim sProc As String
+        Dim sFolderPath As String
         Dim theLog As CLog
 
         Dim oApp As Microsoft.Office.Interop.Outlook.Application = m_host.OutlookApplication()
@@ -721,14 +721,14 @@ Error_Described:
                 If oMapiFolder IsNot Nothing Then
                     If oMapiFolder.DefaultItemType = Microsoft.Office.Interop.Outlook.OlItemType.olMailItem Then
                         'Folder contains mail items
-                        sProc = oEngine.YSFolderPath(oMapiFolder)
-                        theLog.SaveMessage("AddEmailAddress", "ScanNow", "Folder: " & sProc, False)
+                        sFolderPath = oEngine.YSFolderPath(oMapiFolder)
+                        theLog.SaveMessage("AddEmailAddress", "ScanNow", "Folder: " & sFolderPath, False)
 
                         ' Sent Items is detected by a case-sensitive substring of the folder path.
                         ' Any subfolder under a Sent Items folder also counts. In such folders
                         ' only the To recipients are collected; elsewhere the sender and the To
                         ' recipients are.
-                        iPos = InStr(1, sProc, "Sent Items")
+                        iPos = InStr(1, sFolderPath, "Sent Items")
                         ' InStr returns 0 when the text is not found, so any position of 1 or more
                         ' counts as True.
                         If iPos Then
@@ -901,18 +901,18 @@ Error_Described:
                         recipNameAdded = New Collection
                         recipEmailAdded = New Collection
 
-                        Dim ns As Microsoft.Office.Interop.Outlook.Application = theEngine.olApp
+                        Dim oApp As Microsoft.Office.Interop.Outlook.Application = theEngine.olApp
                         j = 16
                         For index = 1 To recipientEmail.Count
                             j = 18
-                            If Not contact.ContactExists(ns, CStr(recipientName.Item(index)), CStr(recipientEmail.Item(index)), "3") Then
+                            If Not contact.ContactExists(oApp, CStr(recipientName.Item(index)), CStr(recipientEmail.Item(index)), "3") Then
                                 j = 20
                                 recipNameAdded.Add(recipientName.Item(index))
                                 j = 22
                                 recipEmailAdded.Add(recipientEmail.Item(index))
                             End If
                         Next index
-                        ns = Nothing
+                        oApp = Nothing
 
                         If recipNameAdded.Count > 0 Then
                             j = 36
