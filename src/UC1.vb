@@ -53,7 +53,7 @@ Imports AddEmailAddress.AddEmailAddressShared
     Private m_receiveFolderName As String
 
     Private m_exclusionFolderList As Collection
-    Private m_synchronizeFolderList As Collection
+    Private m_scanFolderList As Collection
     Private m_lastHotHelp As String
     Private m_errorState As String
     Private m_helpTexts As Collection
@@ -234,19 +234,19 @@ Imports AddEmailAddress.AddEmailAddressShared
         Dim oApp As Microsoft.Office.Interop.Outlook.Application = m_host.OutlookApplication()
         oMapi = New CExtendedMAPIProperties
         s = "Choose the folder(s) to scan for email addresses to convert to contacts"
-        bRc = oMapi.PickOutlookFolders(oApp, False, m_synchronizeFolderList, s)
+        bRc = oMapi.PickOutlookFolders(oApp, False, m_scanFolderList, s)
         oMapi = Nothing
         If bRc Then
             lstScanFolderName.ClearItems()
             ' FolderCount and the FolderName/FolderEntryId/FolderStoreId keys are the ones ScanNow
             ' reads.
-            SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderCount", CStr(m_synchronizeFolderList.Count))
-            For i = 1 To m_synchronizeFolderList.Count
-                folderName = m_synchronizeFolderList.Item(i).Name
+            SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderCount", CStr(m_scanFolderList.Count))
+            For i = 1 To m_scanFolderList.Count
+                folderName = m_scanFolderList.Item(i).Name
                 SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderName" & i, folderName)
-                entryId = m_synchronizeFolderList.Item(i).EntryID
+                entryId = m_scanFolderList.Item(i).EntryID
                 SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderEntryId" & i, entryId)
-                storeId = m_synchronizeFolderList.Item(i).StoreID
+                storeId = m_scanFolderList.Item(i).StoreID
                 SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderStoreId" & i, storeId)
                 lstScanFolderName.AddItem(folderName)
                 SetDirty()
@@ -268,17 +268,17 @@ Imports AddEmailAddress.AddEmailAddressShared
         Dim oApp As Microsoft.Office.Interop.Outlook.Application = m_host.OutlookApplication()
         oMapi = New CExtendedMAPIProperties
         s = "Choose the folder(s) to scan for email addresses to convert to contacts"
-        bRc = oMapi.PickOutlookFolders(oApp, True, m_synchronizeFolderList, s)
+        bRc = oMapi.PickOutlookFolders(oApp, True, m_scanFolderList, s)
         oMapi = Nothing
         If bRc Then
             lstScanFolderName.ClearItems()
-            SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderCount", CStr(m_synchronizeFolderList.Count))
-            For i = 1 To m_synchronizeFolderList.Count
-                folderName = m_synchronizeFolderList.Item(i).Name
+            SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderCount", CStr(m_scanFolderList.Count))
+            For i = 1 To m_scanFolderList.Count
+                folderName = m_scanFolderList.Item(i).Name
                 SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderName" & i, folderName)
-                entryId = m_synchronizeFolderList.Item(i).EntryID
+                entryId = m_scanFolderList.Item(i).EntryID
                 SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderEntryId" & i, entryId)
-                storeId = m_synchronizeFolderList.Item(i).StoreID
+                storeId = m_scanFolderList.Item(i).StoreID
                 SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderStoreId" & i, storeId)
                 lstScanFolderName.AddItem(folderName)
                 SetDirty()
@@ -452,7 +452,7 @@ Error_Described:
     End Sub
 
     Private Sub UserControl_Terminate()
-        m_synchronizeFolderList = Nothing
+        m_scanFolderList = Nothing
         m_helpTexts = Nothing
         m_host = Nothing
     End Sub
@@ -608,7 +608,7 @@ Error_Described:
 
         ' The collections are rebuilt on every load, so earlier picks held in memory are dropped.
         iCnt = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "ExclusionFolderCount", "0"))
-        m_synchronizeFolderList = New Collection
+        m_scanFolderList = New Collection
         m_exclusionFolderList = New Collection
 
         ' This shows the store folder name in parentheses, for example "(Contacts)", or "(Not
