@@ -528,13 +528,13 @@ Error_Described:
         ' Every previous value must be read before its SaveSetting. Otherwise the comparisons
         ' below would always match and no refresh message would be sent. The default of 1 matches
         ' the LoadValues default, so a key that was never saved counts as shown.
-        prevInspectorButtonState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableInspectorButton", CStr(1)))
+        prevInspectorButtonState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableInspectorButton", "1"))
         SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableInspectorButton", CStr(chkEnableInspectorButton.CheckState))
 
-        prevExplorerButtonState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableExplorerButton", CStr(1)))
+        prevExplorerButtonState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableExplorerButton", "1"))
         SaveSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableExplorerButton", CStr(chkEnableExplorerButton.CheckState))
 
-        prevEnableHotkey = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableHotkey", CStr(0)))
+        prevEnableHotkey = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableHotkey", "0"))
         ' With no keystroke stored, prevHotkey is empty. The first Apply with any non-empty
         ' keystroke therefore differs and sends RefreshHotkey.
         prevHotkey = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "HotkeyKeystroke", "")
@@ -576,7 +576,7 @@ Error_Described:
 
         chkEnableInspectorButton.CheckState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableInspectorButton", "1"))
         chkEnableExplorerButton.CheckState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableExplorerButton", "1"))
-        chkEnableHotkey.CheckState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableHotkey", CStr(0)))
+        chkEnableHotkey.CheckState = CInt(GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "EnableHotkey", "0"))
 
         ' CStr of an enum gives its number, so with nothing stored the hotkey text is "113", the
         ' value of Keys.F2. lblHotkey shows the raw stored string.
@@ -703,9 +703,9 @@ Error_Described:
 
         ' iFolderIndex is a Short, so CShort overflows if the stored count exceeds 32767.
         For iFolderIndex = 1 To CShort(iFoldersCount)
-            folderName = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderName" & CStr(iFolderIndex), "Not Found")
-            folderEntryID = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderEntryId" & CStr(iFolderIndex), "Not Found")
-            folderStoreID = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderStoreId" & CStr(iFolderIndex), "Not Found")
+            folderName = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderName" & iFolderIndex, "Not Found")
+            folderEntryID = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderEntryId" & iFolderIndex, "Not Found")
+            folderStoreID = GetSetting(YSUtil_GetAppTitle(), "AddEmailAddress", "FolderStoreId" & iFolderIndex, "Not Found")
             ' "Not Found" is the marker for a missing registry key. The store id is not checked
             ' here.
             If folderName <> "Not Found" And folderEntryID <> "Not Found" Then
@@ -758,7 +758,7 @@ Error_Described:
         lblFolderName.Text = "Done"
         ' DoEvents lets "Done" paint before the modal message box blocks the UI thread.
         System.Windows.Forms.Application.DoEvents()
-        MsgBox("Added " & CStr(lTotalAdded) & " new contacts to " & theContactFolder.Name, , "Scan Now")
+        MsgBox("Added " & lTotalAdded & " new contacts to " & theContactFolder.Name, , "Scan Now")
 
         oEngine = Nothing
         theContactFolder = Nothing
@@ -990,32 +990,32 @@ Error_Described:
     ''' </summary>
     Private Sub LoadHelpText()
         m_helpTexts = New Collection
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(0)), Me.chkEnableOnSend.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(2)), Me.chkEnableOnReply.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(4)), Me.chkEnableHotkey.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(6)), Me.cmdChooseHotkeys.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(8)), Me.chkEnableExplorerButton.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(10)), Me.chkEnableInspectorButton.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(12)), Me.cmdChooseMultiFolder.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(14)), Me.cmdChooseSingleFolder.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(16)), Me.lstFolderName.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(17)), Me.txtStoreContactsFolder.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(18)), Me.cmdStoreContactsFolder.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(20)), Me.cboDefaultCategory.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(21)), Me.chkCopyCategories.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(23)), Me.chkIndividual.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(25)), Me.lstScanFolderName.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(26)), Me.cmdScanChooseSingleFolder.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(28)), Me.cmdScanChooseMultipleFolder.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(30)), Me.lblFolderName.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(32)), Me.cmdScanNow.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(34)), Me.frmAdvancedOptions.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(36)), Me.frmFoldersToCheck.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(38)), Me.frmFolderToStore.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(40)), Me.frmScanNowFolders.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "0"), Me.chkEnableOnSend.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "2"), Me.chkEnableOnReply.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "4"), Me.chkEnableHotkey.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "6"), Me.cmdChooseHotkeys.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "8"), Me.chkEnableExplorerButton.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "10"), Me.chkEnableInspectorButton.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "12"), Me.cmdChooseMultiFolder.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "14"), Me.cmdChooseSingleFolder.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "16"), Me.lstFolderName.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "17"), Me.txtStoreContactsFolder.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "18"), Me.cmdStoreContactsFolder.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "20"), Me.cboDefaultCategory.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "21"), Me.chkCopyCategories.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "23"), Me.chkIndividual.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "25"), Me.lstScanFolderName.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "26"), Me.cmdScanChooseSingleFolder.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "28"), Me.cmdScanChooseMultipleFolder.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "30"), Me.lblFolderName.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "32"), Me.cmdScanNow.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "34"), Me.frmAdvancedOptions.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "36"), Me.frmFoldersToCheck.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "38"), Me.frmFolderToStore.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "40"), Me.frmScanNowFolders.Name)
         m_helpTexts.Add("", Me.frmScanNowProgress.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(43)), Me.frmWhenToScan.Name)
-        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, CStr(74)), Me.chkDisplayBeforeSaving.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "43"), Me.frmWhenToScan.Name)
+        m_helpTexts.Add(YSUtil_GetHelpForControl(m_langStrings, "74"), Me.chkDisplayBeforeSaving.Name)
     End Sub
 
     ''' <summary>
@@ -1023,33 +1023,33 @@ Error_Described:
     ''' overwritten later by LoadValues.
     ''' </summary>
     Private Sub SetControlsWithLocalStrings()
-        vsIndexTab1.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(47))
-        frmWhenToScan.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(44))
-        Label1.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(45))
-        chkEnableOnReply.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(3))
-        chkEnableOnSend.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(1))
-        Label3.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(46))
-        chkEnableHotkey.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(5))
-        cmdChooseHotkeys.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(7))
-        chkEnableExplorerButton.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(9))
-        chkEnableInspectorButton.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(11))
-        frmFoldersToCheck.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(37))
-        cmdChooseSingleFolder.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(15))
-        cmdChooseMultiFolder.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(13))
-        frmFolderToStore.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(39))
-        cmdStoreContactsFolder.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(19))
-        frmScanNowFolders.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(55))
-        cmdScanChooseSingleFolder.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(27))
-        cmdScanChooseMultipleFolder.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(29))
-        frmScanNowProgress.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(42))
-        lblFolderName.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(31))
-        Frame8.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(49))
-        Label2.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(48))
-        cmdScanNow.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(33))
-        frmAdvancedOptions.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(35))
-        Label4.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(54))
-        chkCopyCategories.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(22))
-        chkIndividual.Text = YSUtil_GetHelpForControl(m_langStrings, CStr(24))
+        vsIndexTab1.Text = YSUtil_GetHelpForControl(m_langStrings, "47")
+        frmWhenToScan.Text = YSUtil_GetHelpForControl(m_langStrings, "44")
+        Label1.Text = YSUtil_GetHelpForControl(m_langStrings, "45")
+        chkEnableOnReply.Text = YSUtil_GetHelpForControl(m_langStrings, "3")
+        chkEnableOnSend.Text = YSUtil_GetHelpForControl(m_langStrings, "1")
+        Label3.Text = YSUtil_GetHelpForControl(m_langStrings, "46")
+        chkEnableHotkey.Text = YSUtil_GetHelpForControl(m_langStrings, "5")
+        cmdChooseHotkeys.Text = YSUtil_GetHelpForControl(m_langStrings, "7")
+        chkEnableExplorerButton.Text = YSUtil_GetHelpForControl(m_langStrings, "9")
+        chkEnableInspectorButton.Text = YSUtil_GetHelpForControl(m_langStrings, "11")
+        frmFoldersToCheck.Text = YSUtil_GetHelpForControl(m_langStrings, "37")
+        cmdChooseSingleFolder.Text = YSUtil_GetHelpForControl(m_langStrings, "15")
+        cmdChooseMultiFolder.Text = YSUtil_GetHelpForControl(m_langStrings, "13")
+        frmFolderToStore.Text = YSUtil_GetHelpForControl(m_langStrings, "39")
+        cmdStoreContactsFolder.Text = YSUtil_GetHelpForControl(m_langStrings, "19")
+        frmScanNowFolders.Text = YSUtil_GetHelpForControl(m_langStrings, "55")
+        cmdScanChooseSingleFolder.Text = YSUtil_GetHelpForControl(m_langStrings, "27")
+        cmdScanChooseMultipleFolder.Text = YSUtil_GetHelpForControl(m_langStrings, "29")
+        frmScanNowProgress.Text = YSUtil_GetHelpForControl(m_langStrings, "42")
+        lblFolderName.Text = YSUtil_GetHelpForControl(m_langStrings, "31")
+        Frame8.Text = YSUtil_GetHelpForControl(m_langStrings, "49")
+        Label2.Text = YSUtil_GetHelpForControl(m_langStrings, "48")
+        cmdScanNow.Text = YSUtil_GetHelpForControl(m_langStrings, "33")
+        frmAdvancedOptions.Text = YSUtil_GetHelpForControl(m_langStrings, "35")
+        Label4.Text = YSUtil_GetHelpForControl(m_langStrings, "54")
+        chkCopyCategories.Text = YSUtil_GetHelpForControl(m_langStrings, "22")
+        chkIndividual.Text = YSUtil_GetHelpForControl(m_langStrings, "24")
     End Sub
 
 #End Region
